@@ -1,10 +1,6 @@
 Public Class ConnectionListTests
     Private Shared Sub AddConnection(ByVal Login As LoginForm, ByVal Description As String, ByVal Server As String, ByVal Database As String, ByVal Password As String)
-        Login.TbxDescription.Text = Description
-        Login.TbxServerName.Text = Server
-        Login.TbxDBName.Text = Database
-        Login.TbxDBUser.Text = "sa"
-        Login.TbxDBPassword.Text = Password
+        TypeConnection(Login, Description, Server, Database, Password)
         Login.BtnAddConnection.PerformClick()
     End Sub
 

@@ -32,24 +32,16 @@ Public Class DatabaseTests
         Next
     End Sub
 
-    Private Shared Sub TypeConnection(ByVal Login As LoginForm, ByVal ServerName As String, ByVal Database As String, ByVal Password As String)
-        Login.TbxDescription.Text = Database
-        Login.TbxServerName.Text = ServerName
-        Login.TbxDBName.Text = Database
-        Login.TbxDBUser.Text = "sa"
-        Login.TbxDBPassword.Text = Password
-    End Sub
-
     <Fact>
     Sub TestConnectionTellsWhetherTheServerTakesIt()
         LoginWindow.Run(Sub(Login)
-                            TypeConnection(Login, Server, "cash", DbPassword)
+                            TypeConnection(Login, "cash", Server, "cash", DbPassword)
                             Login.BtnTestConnect.PerformClick()
-                            TypeConnection(Login, Server, "cash", "Wrong1")
+                            TypeConnection(Login, "cash", Server, "cash", "Wrong1")
                             Login.BtnTestConnect.PerformClick()
-                            TypeConnection(Login, Server, "nothere", DbPassword)
+                            TypeConnection(Login, "nothere", Server, "nothere", DbPassword)
                             Login.BtnTestConnect.PerformClick()
-                            TypeConnection(Login, "localhost,1", "cash", DbPassword)
+                            TypeConnection(Login, "cash", "localhost,1", "cash", DbPassword)
                             Login.BtnTestConnect.PerformClick()
                         End Sub).Close()
         Assert.Equal({"Get Connect with Succesfully.", "Invalid Connection.", "Invalid Connection.", "Invalid Connection."}, Messages)
@@ -57,13 +49,13 @@ Public Class DatabaseTests
 
     ''' <summary>Adds a connection that fails and one that works, and connects the second row</summary>
     Private Shared Sub ConnectSecondRow(ByVal Login As LoginForm)
-        TypeConnection(Login, Server, "cash", "Wrong1")
+        TypeConnection(Login, "cash", Server, "cash", "Wrong1")
         Login.BtnAddConnection.PerformClick()
         Login.GridControl2.CurrentCell = Login.GridControl2.Rows(0).Cells(0)
         Login.BtnGetConnect.PerformClick()
         Assert.Equal({"Invalid Connection."}, Messages)
         Assert.False(Login.PnlLogin.Visible)
-        TypeConnection(Login, Server, "cash", DbPassword)
+        TypeConnection(Login, "cash", Server, "cash", DbPassword)
         Login.BtnAddConnection.PerformClick()
         Login.GridControl2.CurrentCell = Login.GridControl2.Rows(1).Cells(0)
         Login.BtnGetConnect.PerformClick()

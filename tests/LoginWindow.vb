@@ -48,6 +48,15 @@ Module LoginWindow
         Return Folder
     End Function
 
+    ''' <summary>Types a connection into the Database Connection box, for user sa</summary>
+    Sub TypeConnection(ByVal Login As LoginForm, ByVal Description As String, ByVal Server As String, ByVal Database As String, ByVal Password As String)
+        Login.TbxDescription.Text = Description
+        Login.TbxServerName.Text = Server
+        Login.TbxDBName.Text = Database
+        Login.TbxDBUser.Text = "sa"
+        Login.TbxDBPassword.Text = Password
+    End Sub
+
     ''' <summary>Rows of the connection grid, as the texts of their cells</summary>
     Function GridRows(ByVal Login As LoginForm) As List(Of String)
         Return Login.GridControl2.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))).ToList
