@@ -34,6 +34,20 @@ Public Class LoginForm
     End Function
 
     ''' <summary>
+    ''' Check password against hashed password of CS_USER
+    ''' </summary>
+    ''' <param name="PWD">String password</param>
+    ''' <param name="HashedPWD">salt:hash, hash in hex of PBKDF2-SHA256 (100000 iterations, 32 bytes) of the password with the salt's UTF-8 bytes</param>
+    ''' <returns>True: when password gives the same hash</returns>
+    ''' <remarks></remarks>
+    Private Function CheckPassword(ByVal PWD As String, ByVal HashedPWD As String) As Boolean
+        Dim SaltHash As String() = HashedPWD.Split(":"c)
+        Using Pbkdf2 As New Security.Cryptography.Rfc2898DeriveBytes(PWD, System.Text.Encoding.UTF8.GetBytes(SaltHash(0)), 100000, Security.Cryptography.HashAlgorithmName.SHA256)
+            Return BitConverter.ToString(Pbkdf2.GetBytes(32)).Replace("-", "") = SaltHash(1)
+        End Using
+    End Function
+
+    ''' <summary>
     ''' Load database configuration from DBConfig.xml file
     ''' </summary>
     ''' <remarks></remarks>
@@ -84,13 +98,13 @@ Public Class LoginForm
     ''' <param name="Config">Database configuration row</param>
     ''' <remarks></remarks>
     Private Function GetSqlConnString(ByVal Config As DataRow)
-        Dim ConnStr As String
-        ConnStr = "packet size=4096;user id=" + Config("DB_USER") _
-                    + ";Password=" + DecodePassword(Config("DB_PASSWORD")) _
-                    + ";data source=" + Config("SERVER_NAME") _
-                    + ";persist security info=False;initial catalog=" + Config("DB_NAME")
+        Dim ConnStr As New SqlConnectionStringBuilder("packet size=4096;persist security info=False")
+        ConnStr.UserID = Config("DB_USER")
+        ConnStr.Password = DecodePassword(Config("DB_PASSWORD"))
+        ConnStr.DataSource = Config("SERVER_NAME")
+        ConnStr.InitialCatalog = Config("DB_NAME")
 
-        Return ConnStr
+        Return ConnStr.ConnectionString
     End Function
 
     ''' <summary>
@@ -120,11 +134,10 @@ Public Class LoginForm
         Try
             SqlConn.Open()
             Dim SqlCmd As SqlClient.SqlCommand = SqlConn.CreateCommand
-            SqlCmd.CommandText = "select ID, PASSWORD, NAME from CS_USER where ID = @USER_ID and PASSWORD = @PASSWORD"
+            SqlCmd.CommandText = "select ID, PASSWORD, NAME from CS_USER where ID = @USER_ID"
             SqlCmd.Parameters.AddWithValue("@USER_ID", Me.TbxUserID.Text.Trim)
-            SqlCmd.Parameters.AddWithValue("@PASSWORD", Me.TbxPassword.Text.Trim)
             Dim SqlReader As SqlClient.SqlDataReader = SqlCmd.ExecuteReader
-            If SqlReader.Read Then
+            If SqlReader.Read AndAlso CheckPassword(Me.TbxPassword.Text.Trim, SqlReader.Item("PASSWORD").ToString) Then
                 Configuration.LoginUser = SqlReader.Item("ID").ToString
                 Success = True
             End If

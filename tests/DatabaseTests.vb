@@ -3,6 +3,9 @@ Imports Mono.Data.Sqlite
 Public Class DatabaseTests
     Private Const DbPassword As String = "Secret1"
     Private Shared ReadOnly Server As String
+    ' Stored passwords pw1 and pw2, made as the README shows (openssl kdf ... PBKDF2)
+    Private Const AdminStored As String = "e41487ad268a17f6:F1DE535512F7A08F9E9D5CEDAB38066077544AB0C8B29326F724901537838E7A"
+    Private Const BobStored As String = "477affdb62ed4314:3A04B575E05D65C8B89A0C70BF12E19C853B474A38805FA4783F08DAD7B3D8AD"
 
     ''' <summary>Starts the SQL Server stand-in on a free port of this machine, with database "cash" holding two users</summary>
     Shared Sub New()
@@ -14,7 +17,7 @@ Public Class DatabaseTests
         Using Db As New SqliteConnection("Data Source=" & Path.Combine(Folder, "cash.db"))
             Db.Open()
             Using Cmd As New SqliteCommand(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CS_USER.sql")) &
-                                           "INSERT INTO CS_USER VALUES ('admin', 'pw1', 'Admin'), ('bob', 'pw2', 'Bob');", Db)
+                                           "INSERT INTO CS_USER VALUES ('admin', '" & AdminStored & "', 'Admin'), ('bob', '" & BobStored & "', 'Bob');", Db)
                 Cmd.ExecuteNonQuery()
             End Using
         End Using
@@ -69,7 +72,7 @@ Public Class DatabaseTests
                                                    Assert.Equal(Server, Configuration.CFDataSource)
                                                    Assert.Equal("cash", Configuration.CFDatabase)
                                                    Assert.Equal("sa", Configuration.CFUser)
-                                                   Assert.Contains("initial catalog=cash", Configuration.ConnectionStr)
+                                                   Assert.Contains("Initial Catalog=cash", Configuration.ConnectionStr)
                                                    Assert.Equal("Server=" & Server & " Database=cash", Login.LblCurrentConnection.Text)
                                                    Assert.True(Login.PnlLogin.Visible)
                                                    Assert.True(Login.BtnLogin.Enabled)
@@ -86,6 +89,9 @@ Public Class DatabaseTests
                                                    Login.TbxPassword.Text = "pw1"
                                                    Login.BtnLogin.PerformClick()
                                                    Assert.Equal("Incorrect Username or Password.", Messages.Last)
+                                                   Login.TbxPassword.Text = BobStored
+                                                   Login.BtnLogin.PerformClick()
+                                                   Assert.Equal({"Incorrect Username or Password.", "Incorrect Username or Password."}, Messages.Skip(1))
                                                    Assert.Equal(DialogResult.None, Login.DialogResult)
                                                    Login.TbxPassword.Text = "pw2"
                                                    Login.BtnLogin.PerformClick()
