@@ -173,7 +173,7 @@ Public Class LoginForm
     End Sub
 
     Private Sub BtnDelConnection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDelConnection.Click
-        If GridView2.FocusedRowHandle <> -999999 Then
+        If GridView2.FocusedRowHandle <> DevExpress.XtraGrid.GridControl.InvalidRowHandle Then
             Me.DataTable1.Rows(GridView2.GetDataSourceRowIndex(GridView2.FocusedRowHandle)).Delete()
             Me.DataTable1.AcceptChanges()
         End If
@@ -196,7 +196,7 @@ Public Class LoginForm
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub BtnGetConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnGetConnect.Click
-        If GridView2.FocusedRowHandle <> -999999 Then
+        If GridView2.FocusedRowHandle <> DevExpress.XtraGrid.GridControl.InvalidRowHandle Then
             ResetConnection()
             Dim SelectedRow As DataRow = DataTable1.Rows(GridView2.GetDataSourceRowIndex(GridView2.FocusedRowHandle))
 

@@ -151,6 +151,7 @@ Namespace DevExpress.XtraGrid
     ''' <summary>A grid showing the rows of its DataSource and DataMember in the columns of its main view</summary>
     Public Class GridControl
         Inherits DataGridView
+        Public Const InvalidRowHandle As Integer = -999999
         Public ReadOnly Property EmbeddedNavigator As New Control
         Public Property MainView As Views.Base.BaseView
         Public ReadOnly Property ViewCollection As New List(Of Views.Base.BaseView)
@@ -207,7 +208,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
     Public Class GridView
         Inherits Base.BaseView
         Implements ISupportInitialize
-        Public Const InvalidRowHandle As Integer = -999999
         Public ReadOnly Property Appearance As New GridAppearances
         Public ReadOnly Property Columns As New List(Of XtraGrid.Columns.GridColumn)
         Public ReadOnly Property OptionsBehavior As New GridOptionsBehavior
@@ -218,7 +218,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
         ''' <summary>Index of the focused row in the grid, or InvalidRowHandle when no row is focused</summary>
         Public ReadOnly Property FocusedRowHandle As Integer
             Get
-                If GridControl.CurrentRow Is Nothing Then Return InvalidRowHandle
+                If GridControl.CurrentRow Is Nothing Then Return XtraGrid.GridControl.InvalidRowHandle
                 Return GridControl.CurrentRow.Index
             End Get
         End Property
