@@ -16,9 +16,7 @@ Public Class LoginForm
     ''' <returns>encoded DTAPI password</returns>
     ''' <remarks></remarks>
     Private Function EncodePassword(ByVal PWD As String) As String
-        Dim CipherPwd As String = ""
-        CipherPwd = Encoder.Base64Encode(Dpapi.Encrypt(PWD))
-        Return CipherPwd
+        Return Encoder.Base64Encode(Dpapi.Encrypt(PWD))
     End Function
 
     ''' <summary>
@@ -28,9 +26,7 @@ Public Class LoginForm
     ''' <returns>String password</returns>
     ''' <remarks></remarks>
     Private Function DecodePassword(ByVal EnPWD As String) As String
-        Dim PlainPwd As String = ""
-        PlainPwd = Dpapi.Decrypt(Encoder.Base64Decode(EnPWD))
-        Return PlainPwd
+        Return Dpapi.Decrypt(Encoder.Base64Decode(EnPWD))
     End Function
 
     ''' <summary>
